@@ -84,6 +84,14 @@ Public Class UpdateDlg
 
     End Sub
 
+    ''' <summary>
+    ''' Updates the device at m_ip by sending its files with uploadFile.
+    ''' </summary>
+    Private Function doUpdate() As Boolean
+        lbMSg.Items.Insert(0, "Update " & m_ip & " ....")
+        Return uploadFile()
+    End Function
+
 
 #End Region
 

@@ -27,6 +27,7 @@ Public Class UtilSet
         While reader.Peek() >= 0
             str = reader.ReadToEnd()
         End While
+        reader.Close()
         Return str.ToString()
     End Function
     Public Shared Function getStringByUrlAndAuth(ByVal url As String, ByVal id As String, ByVal pwd As String) As String
@@ -54,6 +55,7 @@ Public Class UtilSet
                     str = str + " " + line
                 End If
             End While
+            sr.Close()
 
         Catch ex As Exception
             Console.WriteLine(" error  " + url + " " + ex.ToString())
@@ -80,6 +82,7 @@ Public Class UtilSet
                     str = str + " " + line
                 End If
             End While
+            sr.Close()
 
         Catch ex As Exception
             Console.WriteLine(" error  " + url + " " + ex.ToString())
