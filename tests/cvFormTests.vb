@@ -57,7 +57,8 @@ Public Class cvFormTests
         ' SearchDlg's Stop acts on the default cvForm, as in the program.
         Dim form As cvForm = Global.WiFi_Module_Utility.My.MyProject.Forms.cvForm
         Dim dlg As SearchDlg = Global.WiFi_Module_Utility.My.MyProject.Forms.SearchDlg
-        Dim goesOn As Boolean
+        Dim goesOn, cancelled As Boolean
+        AddHandler form.BackgroundWorker1.RunWorkerCompleted, Sub(sender, e) cancelled = e.Cancelled
         Using answer As Timer = Answering(DialogResult.No, DialogResult.Yes), stopper As New Timer With {.Interval = 300}
             AddHandler stopper.Tick, Sub()
                                          stopper.Stop()
@@ -73,9 +74,13 @@ Public Class cvFormTests
             form.btnSearch.PerformClick()
             Assert.True(goesOn)
             Assert.Equal(2, answer.Tag)
-            Assert.True(form.BackgroundWorker1.CancellationPending)
             Assert.Empty(form.lbIps.Items)
             Assert.False(dlg.Visible)
+            ' The cancelled worker ends on this thread.
+            While form.BackgroundWorker1.IsBusy
+                Application.DoEvents()
+            End While
+            Assert.True(cancelled)
         End Using
     End Sub
 
