@@ -1,7 +1,7 @@
 Public Class cvForm
 
     ' The UDP port the modules listen on for the search broadcast.
-    Public Const SEARCH_PORT As Integer = 1500
+    Private Const SEARCH_PORT As Integer = 1500
 
     ''' <summary>
     ''' Starts the search with the typed PC address; SearchDlg shows it until the worker ends.
@@ -70,10 +70,7 @@ Public Class cvForm
         If lbIps.SelectedItems.Count = 1 Then
             MessageBox.Show(lbIps.SelectedItem & "," & UpdateDlg.updateDevice(root, lbIps.SelectedItem, files), "System Message")
         Else
-            Dim ips As New List(Of String)
-            For Each ip As String In lbIps.SelectedItems
-                ips.Add(ip)
-            Next
+            Dim ips As List(Of String) = lbIps.SelectedItems.Cast(Of String).ToList()
             MessageBox.Show(String.Join(vbCrLf, UpdateDlg.updateDevices(root, ips, files)), "System Message")
         End If
     End Sub
