@@ -5,7 +5,7 @@ Public Class UpdateDlg
     Private m_ip As String
     Private m_files() As String
     Private m_ftp As Boolean = False
-    Private m_adminpwd As String = "admin"
+    Private m_adminpwd As String = My.Settings.AdminPassword
 
     ''' <summary>
     ''' Show does not block, so doUpdate runs at once while the dialog is visible.
@@ -42,13 +42,13 @@ Public Class UpdateDlg
             Dim msg As String
 
             If -1 = m_files(i).IndexOf(".") Then
-                msg = UtilSet.ftpUploadFile("admin", "admin", _
+                msg = UtilSet.ftpUploadFile(My.Settings.AdminUser, m_adminpwd, _
                                     "ftp://" & m_ip & "/%2F/" _
                                     & m_files(i), m_root & m_files(i))
                 Console.WriteLine("ftp://" & m_ip & "/%2F/" _
                                     & m_files(i) & " ftpUploadFile: " & msg)
             Else
-                msg = UtilSet.ftpUploadFile("admin", "admin", _
+                msg = UtilSet.ftpUploadFile(My.Settings.AdminUser, m_adminpwd, _
                                     "ftp://" & m_ip & "/%2F/" _
                                     & m_files(i), m_root & m_files(i))
                 Console.WriteLine("ftp://" & m_ip & "/%2F/" _

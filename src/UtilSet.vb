@@ -127,6 +127,7 @@ Public Class UtilSet
         Try
             f = request.GetRequestStream()
         Catch ex As Exception
+            fi.Close()
             str = getfileName(ftpUrl) + " " + ex.Message
             Return str
         End Try
@@ -185,20 +186,20 @@ Public Class UtilSet
         Console.WriteLine("end " + ftpUrl + " " + DateTime.Now.ToString("HH:mm:ss.ff"))
         Return str
     End Function
-    Public Shared Function ftpRenameFile(ByVal ftpuser As String, ByVal ftppd As String, ByVal ftpUrl As String) As String
+    Public Shared Function ftpRenameFile(ByVal ftpuser As String, ByVal ftppd As String, ByVal ftpUrl As String, ByVal newName As String) As String
         Dim request As FtpWebRequest = FtpWebRequest.Create(ftpUrl)
         Console.WriteLine("begin " + ftpUrl + " " + DateTime.Now.ToString("HH:mm:ss.ff"))
         Dim response As FtpWebResponse
         Dim i As Integer
         Dim name As String
-        name = ftpUrl
+        name = newName
         i = name.LastIndexOf("/")
         i = i + 1
         name = name.Substring(i, name.Length - i)
         request.Credentials = New NetworkCredential(ftpuser, ftppd)
         request.UseBinary = True
         request.Method = WebRequestMethods.Ftp.Rename
-        ' The new name is the last path segment of ftpUrl.
+        ' The new name is the last path segment of newName, so the file stays in its folder.
         request.RenameTo = name
         Dim str As String
         Try

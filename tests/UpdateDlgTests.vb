@@ -37,6 +37,16 @@ Public Class UpdateDlgTests
             Assert.False(dlg.updateDevice(folder, "127.0.0.2", {"lost.txt", "after.txt"}))
         End Using
         Assert.False(IO.File.Exists(IO.Path.Combine(Modules, "127.0.0.2", "after.txt")))
+        ' The device's password comes from the settings.
+        Global.WiFi_Module_Utility.My.MySettings.Default("AdminPassword") = "wrong"
+        Try
+            Using dlg As New UpdateDlg()
+                Assert.False(dlg.updateDevice(folder, "127.0.0.2", {"after.txt"}))
+            End Using
+        Finally
+            Global.WiFi_Module_Utility.My.MySettings.Default.Reload()
+        End Try
+        Assert.False(IO.File.Exists(IO.Path.Combine(Modules, "127.0.0.2", "after.txt")))
     End Sub
 
     <Fact>

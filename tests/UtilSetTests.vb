@@ -46,12 +46,13 @@ Public Class UtilSetTests
     <Fact>
     Public Sub ftpRenameFile_and_ftpDeleteFile_act_on_the_device()
         Dim path As String = IO.Path.Combine(Module2, "gone.txt")
-        IO.File.WriteAllText(path, "x")
-        Assert.Equal("gone.txt delet Success. ", UtilSet.ftpRenameFile("admin", "admin", "ftp://127.0.0.2/%2F/gone.txt"))
+        IO.File.WriteAllText(IO.Path.Combine(Module2, "old.txt"), "x")
+        Assert.Equal("old.txt delet Success. ", UtilSet.ftpRenameFile("admin", "admin", "ftp://127.0.0.2/%2F/old.txt", "gone.txt"))
+        Assert.False(IO.File.Exists(IO.Path.Combine(Module2, "old.txt")))
         Assert.Equal(" delet Success. ", UtilSet.ftpDeleteFile("admin", "admin", "ftp://127.0.0.2/%2F/gone.txt"))
         Assert.False(IO.File.Exists(path))
         Assert.StartsWith("ftp://127.0.0.2/%2F/gone.txt ", UtilSet.ftpDeleteFile("admin", "admin", "ftp://127.0.0.2/%2F/gone.txt"))
-        Assert.StartsWith("ftp://127.0.0.2/%2F/gone.txt ", UtilSet.ftpRenameFile("admin", "admin", "ftp://127.0.0.2/%2F/gone.txt"))
+        Assert.StartsWith("ftp://127.0.0.2/%2F/gone.txt ", UtilSet.ftpRenameFile("admin", "admin", "ftp://127.0.0.2/%2F/gone.txt", "old.txt"))
     End Sub
 
     <Fact>

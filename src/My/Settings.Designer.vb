@@ -43,6 +43,24 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("admin")> _
+        Public ReadOnly Property AdminUser() As String
+            Get
+                Return CType(Me("AdminUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("admin")> _
+        Public ReadOnly Property AdminPassword() As String
+            Get
+                Return CType(Me("AdminPassword"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
