@@ -28,7 +28,7 @@ Public Class UtilSet
             str = reader.ReadToEnd()
         End While
         reader.Close()
-        Return str.ToString()
+        Return str
     End Function
     Public Shared Function getStringByUrlAndAuth(ByVal url As String, ByVal id As String, ByVal pwd As String) As String
         Dim auth As String
@@ -43,13 +43,10 @@ Public Class UtilSet
         req.Timeout = 2000
         Try
             s = req.GetResponse().GetResponseStream()
-            Dim i As Integer
             Dim sr As New System.IO.StreamReader(s)
             Dim line As String = ""
-            i = 0
             ' Each line gets a leading space, so lines "a" and "b" return " a b".
             While Not line Is Nothing
-                i = i + 1
                 line = sr.ReadLine()
                 If Not line Is Nothing Then
                     str = str + " " + line
@@ -74,9 +71,7 @@ Public Class UtilSet
             Dim s As System.IO.Stream = res.GetResponseStream()
             Dim sr As New System.IO.StreamReader(s)
             Dim line As String = ""
-            Dim i As Integer = 0
             While Not line Is Nothing
-                i = i + 1
                 line = sr.ReadLine()
                 If Not line Is Nothing Then
                     str = str + " " + line
