@@ -18,8 +18,7 @@ Public Class UpdateDlg
         lbMSg.Items.Clear()
         ProgressBar1.Value = 0
         Me.Show()
-        Dim result As Boolean = doUpdate()
-        Return result
+        Return doUpdate()
     End Function
 
     Private Sub btnClose_Click(sender As System.Object, e As System.EventArgs) Handles btnClose.Click
